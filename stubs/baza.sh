@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Starts the stand-in of Optima's company database: installs PostgreSQL when missing, starts it, and
+# creates the role, the database and the schema of stubs/optima.sql (connection string "Optima" in
+# src/App.config).
+set -e
+cd "$(dirname "$0")"
+if ! command -v pg_ctlcluster >/dev/null; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq postgresql >/dev/null
+fi
+service postgresql start >/dev/null
+until su postgres -c "pg_isready -q"; do sleep 1; done
+psql_() { su postgres -c "psql -v ON_ERROR_STOP=1 -qtA $*"; }
+[ -n "$(psql_ "-c \"SELECT 1 FROM pg_roles WHERE rolname='optima'\"")" ] ||
+  psql_ "-c \"CREATE ROLE optima LOGIN PASSWORD 'optima'\""
+[ -n "$(psql_ "-c \"SELECT 1 FROM pg_database WHERE datname='optima'\"")" ] ||
+  psql_ "-c \"CREATE DATABASE optima OWNER optima\""
+psql_ "-d optima" < optima.sql
+psql_ "-d optima -c \"GRANT ALL ON SCHEMA cdn TO optima; GRANT ALL ON ALL TABLES IN SCHEMA cdn TO optima; GRANT ALL ON ALL SEQUENCES IN SCHEMA cdn TO optima\""
