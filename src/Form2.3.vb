@@ -51,7 +51,7 @@ Partial Public Class Form2
                     JK_ProgressBar_w_Text1.Refresh()
                     ' The loops run on the UI thread, so DoEvents is what lets the bar and log
                     ' repaint between rows.
-                    Application.DoEvents()
+                    My.Application.DoEvents()
 
 
                     ' This uses the same registry key that Button_Folder_Zapisu_Plikow_Click
@@ -93,7 +93,7 @@ Partial Public Class Form2
                     ' The bar is forced to full even when rows were skipped.
                     JK_ProgressBar_w_Text1.Value = JK_ProgressBar_w_Text1.MaxValue
                     JK_ProgressBar_w_Text1.Refresh()
-                    Application.DoEvents()
+                    My.Application.DoEvents()
                 ElseIf RadioButton_Kompresuj_Nowy_Link.Checked = True Then
 
 
@@ -118,7 +118,7 @@ Partial Public Class Form2
                     JK_ProgressBar_w_Text1.MaxValue = pom_tab.Rows.Count
                     JK_ProgressBar_w_Text1.Value = 0
                     JK_ProgressBar_w_Text1.Refresh()
-                    Application.DoEvents()
+                    My.Application.DoEvents()
 
 
                     Dim p As Integer = 0
@@ -140,7 +140,7 @@ Partial Public Class Form2
                             Form_Status_Dodaj_Opis("#PBłąd kasowania: " & ex.Message)
                         End Try
 
-                        Application.DoEvents()
+                        My.Application.DoEvents()
 
                     Next
 
@@ -148,7 +148,7 @@ Partial Public Class Form2
                     JK_ProgressBar_w_Text1.Tekst = "Koniec kasowania danych binarnych " & p & " z " & pom_tab.Rows.Count
                     JK_ProgressBar_w_Text1.Value = JK_ProgressBar_w_Text1.MaxValue
                     JK_ProgressBar_w_Text1.Refresh()
-                    Application.DoEvents()
+                    My.Application.DoEvents()
 
                 ElseIf RadioButton_Kopiuj_DaneBinarne.Checked = True Then
 
@@ -165,7 +165,7 @@ Partial Public Class Form2
                         JK_ProgressBar_w_Text1.MaxValue = pom_tab.Rows.Count
                         JK_ProgressBar_w_Text1.Value = 0
                         JK_ProgressBar_w_Text1.Refresh()
-                        Application.DoEvents()
+                        My.Application.DoEvents()
 
 
                         Dim p As Integer = 0
@@ -183,14 +183,14 @@ Partial Public Class Form2
                             ' The file name is appended straight to the label text, so that text
                             ' must already end with a path separator.
                             GenerujDokumenty.rDanabinarna.PobierzWartoscEx(Label_Sciezka_Do_Plikow_TylkoKopiuj.Text & pomRow("DAB_NazwaPliku"))
-                            Application.DoEvents()
+                            My.Application.DoEvents()
 
                         Next
 
                         JK_ProgressBar_w_Text1.Tekst = "Koniec eksportu danych do folderu " & p & " z " & pom_tab.Rows.Count
                         JK_ProgressBar_w_Text1.Value = JK_ProgressBar_w_Text1.MaxValue
                         JK_ProgressBar_w_Text1.Refresh()
-                        Application.DoEvents()
+                        My.Application.DoEvents()
 
                     End If
 
