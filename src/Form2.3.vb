@@ -37,15 +37,18 @@ Partial Public Class Form2
 
                 GenerujDokumenty.rDanabinarna = New CDNTwrb1.DanaBinarnaClass
 
-                If RadioButton_Kompresuj_Nowy_Atrybut.Checked = True Then
+                If RadioButton_Kompresuj_Nowy_Atrybut.Checked = True OrElse RadioButton_Kompresuj_Nowy_Link.Checked = True Then
                     Dim pom_Kod_Atrybutu As String
+                    ' The NOWY załącznik mode takes its code from its own combo box.
+                    Dim pom_Combo As ComboBox = If(RadioButton_Kompresuj_Nowy_Atrybut.Checked, ComboBox_Atr_Atrybut, ComboBox_Atr_Link)
+                    Dim pom_Opis As String = If(RadioButton_Kompresuj_Nowy_Atrybut.Checked, "nowy atrybut", "nowy załącznik")
                     ' Takes the text between a leading "[" and the first "]", e.g. "[FOTO]
                     ' Zdjęcia" gives InStr 6, length 4, code "FOTO". Without a "]" the length is
                     ' -2, Mid raises, and the outer Catch logs it as a conversion error.
-                    pom_Kod_Atrybutu = Mid(ComboBox_Atr_Atrybut.Text.Trim, 2, InStr(ComboBox_Atr_Atrybut.Text.Trim, "]") - 2)
+                    pom_Kod_Atrybutu = Mid(pom_Combo.Text.Trim, 2, InStr(pom_Combo.Text.Trim, "]") - 2)
 
                     'WSZYSTKIE PLIKI OPRÓCZ PDF
-                    JK_ProgressBar_w_Text1.Tekst = "Kompresja i dodanie ikony jako nowy atrybut 0 z " & pom_tab.Rows.Count
+                    JK_ProgressBar_w_Text1.Tekst = "Kompresja i dodanie ikony jako " & pom_Opis & " 0 z " & pom_tab.Rows.Count
                     JK_ProgressBar_w_Text1.MaxValue = pom_tab.Rows.Count
                     JK_ProgressBar_w_Text1.Value = 0
                     JK_ProgressBar_w_Text1.Refresh()
@@ -68,6 +71,8 @@ Partial Public Class Form2
                     ' The code is upper-cased and each apostrophe is doubled so it stays inside
                     ' the quoted filter literal, e.g. O'K becomes O''K.
                     GenerujDokumenty._ATR1 = JK_OPT_Sesja.CreateObject("CDN.DefAtrybuty", "DeA_Typ=1 and DeA_Kod='" & pom_Kod_Atrybutu.Trim.ToUpper.Replace("'", "''") & "'")
+                    ' DodajMiniaturyZalacznik looks _ATR1 up again by nowy_ATR after each save.
+                    GenerujDokumenty.nowy_ATR = pom_Kod_Atrybutu
 
                     Dim p As Integer = 0
                     For Each pomRow As DataRow In pom_tab.Rows
@@ -81,24 +86,23 @@ Partial Public Class Form2
                             JK_ProgressBar_w_Text1.Refresh()
                             Form_Status_Dodaj_Opis("Pomijam plik " & GenerujDokumenty.pom_path & pomRow("DAB_NazwaPliku"))
                         Else
-                            JK_ProgressBar_w_Text1.Tekst = "Kompresja i dodanie ikony jako nowy atrybut " & p & " z " & pom_tab.Rows.Count & vbCrLf & pomRow("DAB_NazwaPliku")
+                            JK_ProgressBar_w_Text1.Tekst = "Kompresja i dodanie ikony jako " & pom_Opis & " " & p & " z " & pom_tab.Rows.Count & vbCrLf & pomRow("DAB_NazwaPliku")
                             JK_ProgressBar_w_Text1.Refresh()
-                            DodajMiniaturyAtrybut(pomRow, pom_Kod_Atrybutu)
+                            If RadioButton_Kompresuj_Nowy_Atrybut.Checked Then
+                                DodajMiniaturyAtrybut(pomRow, pom_Kod_Atrybutu)
+                            Else
+                                DodajMiniaturyZalacznik(pomRow)
+                            End If
                         End If
 
                     Next
 
 
-                    JK_ProgressBar_w_Text1.Tekst = "Koniec kompresji i dodania ikony jako nowy atrybut " & p & " z " & pom_tab.Rows.Count
+                    JK_ProgressBar_w_Text1.Tekst = "Koniec kompresji i dodania ikony jako " & pom_Opis & " " & p & " z " & pom_tab.Rows.Count
                     ' The bar is forced to full even when rows were skipped.
                     JK_ProgressBar_w_Text1.Value = JK_ProgressBar_w_Text1.MaxValue
                     JK_ProgressBar_w_Text1.Refresh()
                     My.Application.DoEvents()
-                ElseIf RadioButton_Kompresuj_Nowy_Link.Checked = True Then
-
-
-                    Module_JK_Funkcje.oo()
-
                 ElseIf RadioButton_Kompresuj_Aktuale_Dane.Checked = True Then
 
 

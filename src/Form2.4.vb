@@ -137,7 +137,7 @@ Partial Public Class Form2
                     For Each tab_row As DataRow In tabela_esklep.Rows
                         Try
 
-                            Dim esklepstanowisko As eSklepStanowisko = CObj(eSklepStanowiska.Item("TwGA_TwrGId = " & tab_row("TwGA_TwrGId")))
+                            Dim esklepstanowisko As eSklepStanowisko = CObj(eSklepStanowiska.Item("ESS_DaneFirmyLogo = " & tab_row("ESS_DaneFirmyLogo")))
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Uzupełniam eSklepStanowisko (nazwa: " & esklepstanowisko.Nazwa & ")", False, "", False)
 
