@@ -139,6 +139,8 @@ Partial Public Class Form2
                 If RadioButton_Kasuj_DaneBinarne.Checked Then
                     pom_str = ""
                     If Not (TextBox_Pomijaj.Text.Trim = "") Then pom_str = " ( NOT (DAB_NazwaPliku LIKE '" & TextBox_Pomijaj.Text.Trim.Replace("'", "''") & "%') ) and "
+                    ' Only rows above the set size go, as the mode's label says.
+                    pom_str = pom_str & " DAB_RozmiarWartosci > " & zmniejsz_do_rozmiaru & " and "
 
                     pom_str = pom_str & "     not EXISTS (select * from cdn.TwrAtrybuty where TwA_DABID = DAB_DABId) "
 
