@@ -1,10 +1,14 @@
 Imports Microsoft.Win32
 
-''' <summary>The program's parameters, stored under HKCU\Software\JK\(product name).</summary>
+''' <summary>
+''' The program's parameters, stored under HKCU\Software\JK\(program's name); without a program (a
+''' test runner's domain) under the library's name.
+''' </summary>
 Public Module JK_Rejestry
 
     Private Function Klucz() As RegistryKey
-        Return Registry.CurrentUser.CreateSubKey("Software\JK\" & Application.ProductName)
+        Dim program As Reflection.Assembly = If(Reflection.Assembly.GetEntryAssembly(), GetType(JK_Rejestry).Assembly)
+        Return Registry.CurrentUser.CreateSubKey("Software\JK\" & program.GetName().Name)
     End Function
 
     ''' <summary>The stored value; when none, the default registered with AddNew, else "".</summary>

@@ -14,5 +14,4 @@ psql_() { su postgres -c "psql -v ON_ERROR_STOP=1 -qtA $*"; }
   psql_ "-c \"CREATE ROLE optima LOGIN PASSWORD 'optima'\""
 [ -n "$(psql_ "-c \"SELECT 1 FROM pg_database WHERE datname='optima'\"")" ] ||
   psql_ "-c \"CREATE DATABASE optima OWNER optima\""
-psql_ "-d optima" < optima.sql
-psql_ "-d optima -c \"GRANT ALL ON SCHEMA cdn TO optima; GRANT ALL ON ALL TABLES IN SCHEMA cdn TO optima; GRANT ALL ON ALL SEQUENCES IN SCHEMA cdn TO optima\""
+(echo "SET ROLE optima;"; cat optima.sql) | psql_ "-d optima"
