@@ -9,7 +9,7 @@ Public Class Form_Pusta
     Public SS_Dolny As New StatusStrip With {.Dock = DockStyle.Bottom}
     Public TSL_Status As New ToolStripStatusLabel
     Public TS_ProgressBar As New ToolStripProgressBar With {.Visible = False, .Style = ProgressBarStyle.Marquee}
-    Public progressBar1 As New ProgressBar
+    Public progressBar1 As New ProgressBar With {.Dock = DockStyle.Bottom}
     Public _Form_Opcje As New Panel With {.Visible = False, .BorderStyle = BorderStyle.FixedSingle, .BackColor = SystemColors.Info}
 
     Public Sub New()
