@@ -4,7 +4,7 @@ Imports System.Runtime.InteropServices
 Imports CDNTwrb1
 Imports OptimaStub
 
-Namespace OP_Twrb2Lib
+Namespace OptimaStub
 
     ''' <summary>Stations, producers and brands hold no attributes in this database.</summary>
     Public MustInherit Class KolekcjaBezAtrybutow(Of T As {Obiekt, New})
@@ -16,6 +16,44 @@ Namespace OP_Twrb2Lib
             End Get
         End Property
     End Class
+
+    ''' <summary>A row with the columns (prefix)_Nazwa and (prefix)_Kod.</summary>
+    Public MustInherit Class ObiektNazwany
+        Inherits Obiekt
+        Friend MustOverride ReadOnly Property Przedrostek As String
+
+        Public ReadOnly Property Nazwa As String
+            Get
+                Return Pole(Przedrostek & "_Nazwa")
+            End Get
+        End Property
+
+        Public ReadOnly Property Kod As String
+            Get
+                Return Pole(Przedrostek & "_Kod")
+            End Get
+        End Property
+    End Class
+
+    ''' <summary>A producer or a brand: its logo (prefix)_Logo and its attachments.</summary>
+    Public MustInherit Class ObiektZLogo
+        Inherits ObiektNazwany
+
+        Public WriteOnly Property Logo As Integer
+            Set(value As Integer)
+                Ustaw(Przedrostek & "_Logo", value)
+            End Set
+        End Property
+
+        Public ReadOnly Property Zalaczniki As DaneBinarneLinki
+            Get
+                Return New DaneBinarneLinki With {.Sesja = Sesja, .Wlasciciel = Me}
+            End Get
+        End Property
+    End Class
+End Namespace
+
+Namespace OP_Twrb2Lib
 
     <ProgId("CDN.eSklepStanowiska")>
     Public Class eSklepStanowiska
@@ -30,21 +68,10 @@ Namespace OP_Twrb2Lib
     End Class
 
     Public Class eSklepStanowisko
-        Inherits Obiekt
+        Inherits ObiektNazwany
         Friend Overrides ReadOnly Property Tabela As String = "eSklepStanowiska"
         Friend Overrides ReadOnly Property Klucz As String = "ESS_ESSId"
-
-        Public ReadOnly Property Nazwa As String
-            Get
-                Return Pole("ESS_Nazwa")
-            End Get
-        End Property
-
-        Public ReadOnly Property Kod As String
-            Get
-                Return Pole("ESS_Kod")
-            End Get
-        End Property
+        Friend Overrides ReadOnly Property Przedrostek As String = "ESS"
     End Class
 
     <ProgId("CDN.Producenci")>
@@ -53,33 +80,10 @@ Namespace OP_Twrb2Lib
     End Class
 
     Public Class Producent
-        Inherits Obiekt
+        Inherits ObiektZLogo
         Friend Overrides ReadOnly Property Tabela As String = "Producenci"
         Friend Overrides ReadOnly Property Klucz As String = "Prd_PrdId"
-
-        Public ReadOnly Property Nazwa As String
-            Get
-                Return Pole("Prd_Nazwa")
-            End Get
-        End Property
-
-        Public ReadOnly Property Kod As String
-            Get
-                Return Pole("Prd_Kod")
-            End Get
-        End Property
-
-        Public WriteOnly Property Logo As Integer
-            Set(value As Integer)
-                Ustaw("Prd_Logo", value)
-            End Set
-        End Property
-
-        Public ReadOnly Property Zalaczniki As DaneBinarneLinki
-            Get
-                Return New DaneBinarneLinki With {.Sesja = Sesja, .Wlasciciel = Me}
-            End Get
-        End Property
+        Friend Overrides ReadOnly Property Przedrostek As String = "Prd"
     End Class
 
     <ProgId("CDN.Marki")>
@@ -88,32 +92,9 @@ Namespace OP_Twrb2Lib
     End Class
 
     Public Class Marka
-        Inherits Obiekt
+        Inherits ObiektZLogo
         Friend Overrides ReadOnly Property Tabela As String = "Marki"
         Friend Overrides ReadOnly Property Klucz As String = "Mrk_MrkId"
-
-        Public ReadOnly Property Nazwa As String
-            Get
-                Return Pole("Mrk_Nazwa")
-            End Get
-        End Property
-
-        Public ReadOnly Property Kod As String
-            Get
-                Return Pole("Mrk_Kod")
-            End Get
-        End Property
-
-        Public WriteOnly Property Logo As Integer
-            Set(value As Integer)
-                Ustaw("Mrk_Logo", value)
-            End Set
-        End Property
-
-        Public ReadOnly Property Zalaczniki As DaneBinarneLinki
-            Get
-                Return New DaneBinarneLinki With {.Sesja = Sesja, .Wlasciciel = Me}
-            End Get
-        End Property
+        Friend Overrides ReadOnly Property Przedrostek As String = "Mrk"
     End Class
 End Namespace
