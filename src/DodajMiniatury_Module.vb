@@ -140,7 +140,7 @@ Module DodajMiniatury_Module
 
                     Dim dt_eSklepStanowiska As DataTable
                     ' Shop stations whose company logo is the original binary.
-                    dt_eSklepStanowiska = Tabela_Select("ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID, "", False, 0)
+                    dt_eSklepStanowiska = Tabela_Select("ESS_ESSId,ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID, "", False, 0)
 
                     ' Each station is handled and saved on its own.
                     For Each r As DataRow In dt_eSklepStanowiska.Rows
@@ -148,7 +148,7 @@ Module DodajMiniatury_Module
 
                             Dim reSklepStanowiska As OP_Twrb2Lib.eSklepStanowisko
 
-                            reSklepStanowiska = eSklepStanowiska.Item("ESS_DaneFirmyLogo = " & r("ESS_DaneFirmyLogo"))
+                            reSklepStanowiska = eSklepStanowiska.Item("ESS_ESSId = " & r("ESS_ESSId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam eSklepStanowisko (nazwa: " & reSklepStanowiska.Nazwa & ")", False, "", False, False)
 
                             If Form1.RadioButton_Linki.Checked = True Then
@@ -156,7 +156,7 @@ Module DodajMiniatury_Module
                                 Try
                                     Dim link As CDNTwrb1.DaneBinarneLink
 
-                                    link = eSklepStanowiska.Zalaczniki.AddNew()
+                                    link = reSklepStanowiska.Zalaczniki.AddNew()
                                     link.WBazie = 1                                                                                                                             '--- 0 - lokalnie, 1 - w bazie
                                     link.Typ = 4                                                                                                                                '--- 1 - Logo, 2 - Zdjecie, 3 - Dokument Elektroniczny, 4 - Miniatura, 0 - inne
 
@@ -173,7 +173,7 @@ Module DodajMiniatury_Module
                                 '--- Atrybut -----------------
                                 Try
                                     If _ATR1.Format = 5 Then
-                                        Atrybut1 = eSklepStanowiska.Atrybuty.AddNew()
+                                        Atrybut1 = reSklepStanowiska.Atrybuty.AddNew()
                                         Atrybut1.DefAtrybut = _ATR1
                                         Atrybut1.DABID = Danabinarna1.ID
                                     End If
@@ -207,7 +207,7 @@ Module DodajMiniatury_Module
 
                     Dim dt_Producent As DataTable
                     ' Producers whose logo is the original binary.
-                    dt_Producent = Tabela_Select("Prd_Logo,Prd_Nazwa", "CDN.Producenci", "Prd_Logo = " & rDanabinarna.ID, "", False, 0)
+                    dt_Producent = Tabela_Select("Prd_PrdId,Prd_Logo,Prd_Nazwa", "CDN.Producenci", "Prd_Logo = " & rDanabinarna.ID, "", False, 0)
 
                     ' Each producer is handled and saved on its own.
                     For Each r As DataRow In dt_Producent.Rows
@@ -215,7 +215,7 @@ Module DodajMiniatury_Module
 
                             Dim rProducent As OP_Twrb2Lib.Producent
 
-                            rProducent = Producenci.Item("Prd_Logo = " & r("Prd_Logo"))
+                            rProducent = Producenci.Item("Prd_PrdId = " & r("Prd_PrdId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam Producenta (nazwa: " & rProducent.Nazwa & ")", False, "", False, False)
 
                             If Form1.RadioButton_Linki.Checked = True Then
@@ -240,7 +240,7 @@ Module DodajMiniatury_Module
                                 '--- Atrybut -----------------
                                 Try
                                     If _ATR1.Format = 5 Then
-                                        Atrybut1 = Producenci.Atrybuty.AddNew()
+                                        Atrybut1 = rProducent.Atrybuty.AddNew()
                                         Atrybut1.DefAtrybut = _ATR1
                                         Atrybut1.DABID = Danabinarna1.ID
                                     End If
@@ -274,7 +274,7 @@ Module DodajMiniatury_Module
 
                     Dim dt_Marka As DataTable
                     ' Brands whose logo is the original binary.
-                    dt_Marka = Tabela_Select("Mrk_Logo,Mrk_Nazwa", "CDN.Marki", "Mrk_Logo = " & rDanabinarna.ID, "", False, 0)
+                    dt_Marka = Tabela_Select("Mrk_MrkId,Mrk_Logo,Mrk_Nazwa", "CDN.Marki", "Mrk_Logo = " & rDanabinarna.ID, "", False, 0)
 
                     ' Each brand is handled and saved on its own.
                     For Each r As DataRow In dt_Marka.Rows
@@ -282,7 +282,7 @@ Module DodajMiniatury_Module
 
                             Dim rMarki As OP_Twrb2Lib.Marka
 
-                            rMarki = Marki.Item("Mrk_Logo = " & r("Mrk_Logo"))
+                            rMarki = Marki.Item("Mrk_MrkId = " & r("Mrk_MrkId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam Markę (nazwa: " & rMarki.Nazwa & ")", False, "", False, False)
 
                             If Form1.RadioButton_Linki.Checked = True Then
@@ -307,7 +307,7 @@ Module DodajMiniatury_Module
                                 '--- Atrybut -----------------
                                 Try
                                     If _ATR1.Format = 5 Then
-                                        Atrybut1 = Marki.Atrybuty.AddNew()
+                                        Atrybut1 = rMarki.Atrybuty.AddNew()
                                         Atrybut1.DefAtrybut = _ATR1
                                         Atrybut1.DABID = Danabinarna1.ID
                                     End If

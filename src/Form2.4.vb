@@ -132,19 +132,19 @@ Partial Public Class Form2
 
                     ' Shop stations are matched on their company logo holding the original
                     ' record's ID.
-                    Dim tabela_esklep As DataTable = Module_JK_Tabele.Tabela_Select("ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID, "", False, 0)
+                    Dim tabela_esklep As DataTable = Module_JK_Tabele.Tabela_Select("ESS_ESSId,ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID, "", False, 0)
 
                     For Each tab_row As DataRow In tabela_esklep.Rows
                         Try
 
-                            Dim esklepstanowisko As eSklepStanowisko = CObj(eSklepStanowiska.Item("ESS_DaneFirmyLogo = " & tab_row("ESS_DaneFirmyLogo")))
+                            Dim esklepstanowisko As eSklepStanowisko = CObj(eSklepStanowiska.Item("ESS_ESSId = " & tab_row("ESS_ESSId")))
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Uzupełniam eSklepStanowisko (nazwa: " & esklepstanowisko.Nazwa & ")", False, "", False)
 
                             Try ' ATRYBUT1  
                                 If _ATR1.Format = 5 Then
 
-                                    Atrybut1 = CObj(eSklepStanowiska).Atrybuty.AddNew
+                                    Atrybut1 = CObj(esklepstanowisko).Atrybuty.AddNew
                                     Atrybut1.DefAtrybut = _ATR1
                                     Atrybut1.DABID = Danabinarna1.ID
 

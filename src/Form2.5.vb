@@ -135,11 +135,11 @@ Partial Public Class Form2
 
                     'eSklepStanowiska
                     eSklepStanowiska = JK_OPT_Sesja.CreateObject("CDN.eSklepStanowiska")
-                    Dim _dt_tw2 As DataTable = Tabela_Select("ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID)
+                    Dim _dt_tw2 As DataTable = Tabela_Select("ESS_ESSId,ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID)
                     For Each _rowX1 As DataRow In _dt_tw2.Rows
                         Try
                             Dim eSklepStanowisko As OP_Twrb2Lib.eSklepStanowisko
-                            eSklepStanowisko = eSklepStanowiska("ESS_DaneFirmyLogo = " & _rowX1("ESS_DaneFirmyLogo"))
+                            eSklepStanowisko = eSklepStanowiska("ESS_ESSId = " & _rowX1("ESS_ESSId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam eSklepStanowisko (nazwa: " & eSklepStanowisko.Nazwa & ")")
 
                             If Form1.RadioButton_Linki.Checked Then
@@ -148,7 +148,7 @@ Partial Public Class Form2
                                     Dim Zalacznik As CDNTwrb1.DaneBinarneLink
 
 
-                                    Zalacznik = eSklepStanowiska.Zalaczniki.AddNew
+                                    Zalacznik = eSklepStanowisko.Zalaczniki.AddNew
                                     Zalacznik.WBazie = 1
                                     Zalacznik.Typ = 4
                                     Zalacznik.FileMode = 2
@@ -161,7 +161,7 @@ Partial Public Class Form2
                             Else
                                 Try
                                     If _ATR1.Format = 5 Then
-                                        Atrybut1 = eSklepStanowiska.Atrybuty.AddNew
+                                        Atrybut1 = eSklepStanowisko.Atrybuty.AddNew
                                         Atrybut1.DefAtrybut = _ATR1
                                         Atrybut1.DABID = Danabinarna1.ID
                                     End If
@@ -188,11 +188,11 @@ Partial Public Class Form2
 
                     'Producenci
                     Producenci = JK_OPT_Sesja.CreateObject("CDN.Producenci")
-                    Dim _dt_tw3 As DataTable = Tabela_Select("Prd_Logo,Prd_Nazwa", "CDN.Producenci", "Prd_Logo = " & rDanabinarna.ID)
+                    Dim _dt_tw3 As DataTable = Tabela_Select("Prd_PrdId,Prd_Logo,Prd_Nazwa", "CDN.Producenci", "Prd_Logo = " & rDanabinarna.ID)
                     For Each _rowX1 As DataRow In _dt_tw3.Rows
                         Try
                             Dim Producent As OP_Twrb2Lib.Producent
-                            Producent = Producenci("Prd_Logo = " & _rowX1("Prd_Logo"))
+                            Producent = Producenci("Prd_PrdId = " & _rowX1("Prd_PrdId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam Producenta (nazwa: " & Producent.Nazwa & ")")
 
                             If Form1.RadioButton_Linki.Checked Then
@@ -214,7 +214,7 @@ Partial Public Class Form2
                             Else
                                 Try
                                     If _ATR1.Format = 5 Then
-                                        Atrybut1 = Producenci.Atrybuty.AddNew
+                                        Atrybut1 = Producent.Atrybuty.AddNew
                                         Atrybut1.DefAtrybut = _ATR1
                                         Atrybut1.DABID = Danabinarna1.ID
                                     End If
@@ -241,11 +241,11 @@ Partial Public Class Form2
 
                     'Marki
                     Marki = JK_OPT_Sesja.CreateObject("CDN.Marki")
-                    Dim _dt_tw4 As DataTable = Tabela_Select("Mrk_Logo,Mrk_Nazwa", "CDN.Marki", "Mrk_Logo = " & rDanabinarna.ID)
+                    Dim _dt_tw4 As DataTable = Tabela_Select("Mrk_MrkId,Mrk_Logo,Mrk_Nazwa", "CDN.Marki", "Mrk_Logo = " & rDanabinarna.ID)
                     For Each _rowX1 As DataRow In _dt_tw4.Rows
                         Try
                             Dim Marka As OP_Twrb2Lib.Marka
-                            Marka = Marki("Mrk_Logo = " & _rowX1("Mrk_Logo"))
+                            Marka = Marki("Mrk_MrkId = " & _rowX1("Mrk_MrkId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam Markę (nazwa: " & Marka.Nazwa & ")")
 
                             If Form1.RadioButton_Linki.Checked Then
@@ -267,7 +267,7 @@ Partial Public Class Form2
                             Else
                                 Try
                                     If _ATR1.Format = 5 Then
-                                        Atrybut1 = Marki.Atrybuty.AddNew
+                                        Atrybut1 = Marka.Atrybuty.AddNew
                                         Atrybut1.DefAtrybut = _ATR1
                                         Atrybut1.DABID = Danabinarna1.ID
                                     End If

@@ -6,18 +6,7 @@ Imports OptimaStub
 
 Namespace OptimaStub
 
-    ''' <summary>Stations, producers and brands hold no attributes in this database.</summary>
-    Public MustInherit Class KolekcjaBezAtrybutow(Of T As {Obiekt, New})
-        Inherits Kolekcja(Of T)
-
-        Public ReadOnly Property Atrybuty As TwrAtrybuty
-            Get
-                Throw New NotSupportedException(GetType(T).Name & ": brak atrybutów w tej bazie.")
-            End Get
-        End Property
-    End Class
-
-    ''' <summary>A row with the columns (prefix)_Nazwa and (prefix)_Kod.</summary>
+    ''' <summary>A station, producer or brand: the columns (prefix)_Nazwa and (prefix)_Kod, its attachments.</summary>
     Public MustInherit Class ObiektNazwany
         Inherits Obiekt
         Friend MustOverride ReadOnly Property Przedrostek As String
@@ -33,9 +22,22 @@ Namespace OptimaStub
                 Return Pole(Przedrostek & "_Kod")
             End Get
         End Property
+
+        Public ReadOnly Property Zalaczniki As DaneBinarneLinki
+            Get
+                Return New DaneBinarneLinki With {.Sesja = Sesja, .Wlasciciel = Me}
+            End Get
+        End Property
+
+        ''' <summary>Stations, producers and brands hold no attributes in this database.</summary>
+        Public ReadOnly Property Atrybuty As TwrAtrybuty
+            Get
+                Throw New NotSupportedException(Me.GetType().Name & ": brak atrybutów w tej bazie.")
+            End Get
+        End Property
     End Class
 
-    ''' <summary>A producer or a brand: its logo (prefix)_Logo and its attachments.</summary>
+    ''' <summary>A producer or a brand: its logo (prefix)_Logo.</summary>
     Public MustInherit Class ObiektZLogo
         Inherits ObiektNazwany
 
@@ -44,12 +46,6 @@ Namespace OptimaStub
                 Ustaw(Przedrostek & "_Logo", value)
             End Set
         End Property
-
-        Public ReadOnly Property Zalaczniki As DaneBinarneLinki
-            Get
-                Return New DaneBinarneLinki With {.Sesja = Sesja, .Wlasciciel = Me}
-            End Get
-        End Property
     End Class
 End Namespace
 
@@ -57,14 +53,7 @@ Namespace OP_Twrb2Lib
 
     <ProgId("CDN.eSklepStanowiska")>
     Public Class eSklepStanowiska
-        Inherits KolekcjaBezAtrybutow(Of eSklepStanowisko)
-
-        ''' <summary>The attachments of the station last taken with Item.</summary>
-        Public ReadOnly Property Zalaczniki As DaneBinarneLinki
-            Get
-                Return New DaneBinarneLinki With {.Sesja = Sesja, .Wlasciciel = Ostatni}
-            End Get
-        End Property
+        Inherits Kolekcja(Of eSklepStanowisko)
     End Class
 
     Public Class eSklepStanowisko
@@ -76,7 +65,7 @@ Namespace OP_Twrb2Lib
 
     <ProgId("CDN.Producenci")>
     Public Class Producenci
-        Inherits KolekcjaBezAtrybutow(Of Producent)
+        Inherits Kolekcja(Of Producent)
     End Class
 
     Public Class Producent
@@ -88,7 +77,7 @@ Namespace OP_Twrb2Lib
 
     <ProgId("CDN.Marki")>
     Public Class Marki
-        Inherits KolekcjaBezAtrybutow(Of Marka)
+        Inherits Kolekcja(Of Marka)
     End Class
 
     Public Class Marka

@@ -72,14 +72,13 @@ Namespace OptimaStub
         Friend Wlasciciel As Obiekt
         ''' <summary>The owner's key column when the rows belong to Wlasciciel.</summary>
         Friend KolumnaWlasciciela As String = ""
-        Friend Ostatni As T
 
         ''' <summary>The row that the filter (given SQL) finds; throws when there is none.</summary>
         Default Public ReadOnly Property Item(filtr As String) As T
             Get
-                Ostatni = Znajdz(filtr)
-                If Ostatni Is Nothing Then Throw New KeyNotFoundException("Nie znaleziono obiektu: " & filtr)
-                Return Ostatni
+                Dim obiekt As T = Znajdz(filtr)
+                If obiekt Is Nothing Then Throw New KeyNotFoundException("Nie znaleziono obiektu: " & filtr)
+                Return obiekt
             End Get
         End Property
 
