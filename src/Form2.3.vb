@@ -81,7 +81,7 @@ Partial Public Class Form2
                         ' Appending "" turns a DBNull name into an empty string. OrElse keeps the
                         ' extension check from running on an empty name. The ToUpper comparison
                         ' skips ".pdf" in any letter case.
-                        If (pomRow("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Mid(pomRow("DAB_NazwaPliku"), InStrRev(pomRow("DAB_NazwaPliku"), ".")).ToUpper = ".PDF" Then
+                        If (pomRow("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Mid(pomRow("DAB_NazwaPliku"), Math.Max(InStrRev(pomRow("DAB_NazwaPliku"), "."), 1)).ToUpper = ".PDF" Then
                             JK_ProgressBar_w_Text1.Tekst = "Pomijam plik " & p & " z " & pom_tab.Rows.Count & vbCrLf & pomRow("DAB_NazwaPliku")
                             JK_ProgressBar_w_Text1.Refresh()
                             Form_Status_Dodaj_Opis("Pomijam plik " & GenerujDokumenty.pom_path & pomRow("DAB_NazwaPliku"))

@@ -84,7 +84,7 @@ Module GenerujDokumenty
                 For Each dr In pom_tab.Rows
                     ' OrElse keeps Mid from running on an empty name. The extension check ignores
                     ' case, so ".pdf" is skipped too.
-                    If (dr("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Mid(dr("DAB_NazwaPliku"), InStrRev(dr("DAB_NazwaPliku"), ".")).ToUpper = ".PDF" Then
+                    If (dr("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Mid(dr("DAB_NazwaPliku"), Math.Max(InStrRev(dr("DAB_NazwaPliku"), "."), 1)).ToUpper = ".PDF" Then
                         Form_Status_Dodaj_Opis("Pomijam plik " & pom_path & dr("DAB_NazwaPliku"), False, "", False, False)
                     Else
 
