@@ -14,22 +14,23 @@ Module ZmienFoto_Module
     ''' </summary>
     Public Sub ZmienFoto(ByRef pom_row As DataRow)
         Dim pom_zamien_plik As Boolean
+        Dim pom_podmieniono As Boolean = False
         Dim pom_datatable As DataTable
 
 
         Dim word As Object
         ' A row is processed when it has a file name or its size does not exceed pom_rozm, and its
         ' extension is not .PDF. Other rows are only logged as skipped, together with their size.
-        If (Not (pom_row("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Not pom_row("DAB_RozmiarWartosci") > pom_rozm) And Not Mid(pom_row("DAB_NazwaPliku"), InStrRev(pom_row("DAB_NazwaPliku"), ".")).ToUpper = ".PDF" Then
+        If (Not (pom_row("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Not pom_row("DAB_RozmiarWartosci") > pom_rozm) And Not Mid(pom_row("DAB_NazwaPliku"), Math.Max(InStrRev(pom_row("DAB_NazwaPliku"), "."), 1)).ToUpper = ".PDF" Then
             Try
                 pom_zamien_plik = False ' czy już był przetwarzany????????
                 If Form1.CheckBox_Zastepuj.Checked = True Then
                     pom_zamien_plik = True
                 Else
-                    ' Without the replace option, the row is skipped if an entry named base name +
-                    ' "." + _typ already exists. For example, "foto.bmp" with _typ "JPG" is looked
-                    ' up as "foto.JPG". Quotes are doubled to keep the SQL literal intact.
-                    pom_datatable = Tabela_Select("DAB_NazwaPliku", "cdn.danebinarne", "(DAB_NazwaPliku ='" & Replace(Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1), "'", "''") & "." & _typ & "')", "", False, 0)
+                    ' Without the replace option, the row is skipped if its result, an entry named
+                    ' "_" + base name + "." + _typ, already exists. For example, "foto.bmp" with _typ
+                    ' "JPG" is looked up as "_foto.JPG". Quotes are doubled to keep the SQL literal intact.
+                    pom_datatable = Tabela_Select("DAB_NazwaPliku", "cdn.danebinarne", "(DAB_NazwaPliku ='_" & Replace(Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1), "'", "''") & "." & _typ & "')", "", False, 0)
                     pom_zamien_plik = (pom_datatable.Rows.Count = 0)
                 End If
                 If pom_zamien_plik = True Then
@@ -48,7 +49,9 @@ Module ZmienFoto_Module
 
                     Try
                         Module_Form_Status.Form_Status_Dodaj_Opis("Przetwarzam plik " & pom_path & pom_row("DAB_NazwaPliku") & " ...", False, "", False, False)
+                        Dim pom_podglad As System.Drawing.Image = Form1.PictureBox1.Image
                         Form1.PictureBox1.Image = System.Drawing.Image.FromFile(pom_path & pom_row("DAB_NazwaPliku"))
+                        If pom_podglad IsNot Nothing Then pom_podglad.Dispose()
 
                         Dim image1 As System.Drawing.Image
                         ' Only _typ "PNG" selects the PNG format; any other value produces JPG.
@@ -59,6 +62,7 @@ Module ZmienFoto_Module
                             ' "foto.bmp" becomes pom_path & "_foto.JPG", and the same name is used
                             ' for Nazwa, NazwaPliku and the attached file.
                             image1.Save((pom_path & "_" & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ).Trim)
+                            image1.Dispose()
                             image1 = Nothing
 
 
@@ -109,11 +113,13 @@ Module ZmienFoto_Module
                                     Tabela_WykonajPolecenie("UPDATE CDN.Marki SET Mrk_Logo = " & rDanaBinarna2.ID & " WHERE (Mrk_Logo = " & rDanabinarna.ID & ")", False, 0)
 
                                     Tabela_WykonajPolecenie("UPDATE CDN.eSklepStanowiska SET ESS_DaneFirmyLogo = " & rDanaBinarna2.ID & " WHERE (ESS_DaneFirmyLogo = " & rDanabinarna.ID & ")", False, 0)
+                                    pom_podmieniono = True
 
 
                                 Catch ex As Exception
-                                    ' The error flag is set and processing continues, so the
-                                    ' delete step below still runs.
+                                    ' The error flag is set and processing continues, but the
+                                    ' delete step below is skipped, since records may still point
+                                    ' at the old entry.
                                     GenerujDokumenty_BLAD = True
                                     If Not IsNothing(ex.InnerException) Then
                                         Module_Form_Status.Form_Status_Dodaj_Opis("#CBłąd podmiany danej binarnej!" & vbCrLf & vbCrLf & ex.InnerException.Message, False, "", False, False)
@@ -123,8 +129,8 @@ Module ZmienFoto_Module
                                 End Try
 
                                 ' Deletion is offered only together with reference replacement. It
-                                ' runs after the updates whether or not they succeeded.
-                                If Form1.CheckBox_Kasuj.Checked = True Then
+                                ' runs only after all the updates succeeded.
+                                If Form1.CheckBox_Kasuj.Checked = True AndAlso pom_podmieniono Then
                                     Try
                                         Form1.TSL_Status.Text = "Kasuję daną binarną..."
                                         Module_Form_Status.Form_Status_Dodaj_Opis("#S" & Form1.TSL_Status.Text, False, "", False, False)
@@ -160,9 +166,10 @@ Module ZmienFoto_Module
                         End Try
 
                     Catch ex As Exception
-                        ' A failure while loading or resizing the image is neither logged nor
-                        ' flagged.
+                        ' A failure while loading or resizing the image is logged and flagged.
                         word = pom_path & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ
+                        GenerujDokumenty_BLAD = True
+                        Module_Form_Status.Form_Status_Dodaj_Opis("#CBłąd konwersji pliku " & pom_path & pom_row("DAB_NazwaPliku") & "!" & vbCrLf & vbCrLf & ex.Message, False, "", False, False)
                     End Try
                     Form1.ProgressBar2.Visible = False
                 Else
