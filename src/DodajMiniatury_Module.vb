@@ -341,6 +341,7 @@ Module DodajMiniatury_Module
                 End Try
 
                 '--- Zapisuję miniaturkę do kontrolki PictureBox
+                If Form1.PictureBox1.Image IsNot Nothing Then Form1.PictureBox1.Image.Dispose()
                 Form1.PictureBox1.Image = img
 
                 Form_Status_Dodaj_Opis("     Koniec uzupełniania towarów dana binarną " + pom_path + info_ikona + Mid(pom_row.Item("DAB_NazwaPliku"), 1, InStrRev(pom_row.Item("DAB_NazwaPliku"), ".") - 1) + "." + _typ, False, "", False, False)

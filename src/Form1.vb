@@ -93,8 +93,8 @@ Public Class Form1
     ''' </summary>
     Private Function odswiez() As Integer
         Dim Liczba_Tow As Integer
+        Dim prog As New JK_Progress
         Try
-            Dim prog As New JK_Progress
             module_jk_progres.JK_Progres_Pokaz_Center_Form(Me, prog)
             My.Application.DoEvents()
 
@@ -134,6 +134,7 @@ Public Class Form1
 
             JK_Progres_Ukryj(prog)
         Catch ex As Exception
+            JK_Progres_Ukryj(prog)
             Dim pom_string = "Błąd! (odswiez()) => " & ex.Message
             LOG_Zapisz_do_LOGu(pom_string, "", "Ścieżka do plików LOG")
         End Try
@@ -168,10 +169,10 @@ Public Class Form1
     Private Sub RadioButton_Zamien_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton_Zamien.CheckedChanged
         If _load Then Exit Sub
         If RadioButton_Zamien.Checked = True Then
-            CheckBox_Podmieniaj.Enabled = True
-            CheckBox_Kasuj.Enabled = True
+            CheckBox_Kasuj.Enabled = CheckBox_Podmieniaj.Checked
             CheckBox_Zastepuj.Enabled = True
-            odswiez()
+            Button_Wykonaj.Enabled = Not odswiez() = 0
+            CheckBox_Podmieniaj.Enabled = Button_Wykonaj.Enabled
         End If
         
     End Sub
@@ -185,7 +186,7 @@ Public Class Form1
             CheckBox_Podmieniaj.Checked = False
             CheckBox_Zastepuj.Checked = False
             CheckBox_Zastepuj.Enabled = False
-            odswiez()
+            Button_Wykonaj.Enabled = Not odswiez() = 0
         End If
     End Sub
 

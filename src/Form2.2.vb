@@ -179,6 +179,7 @@ Partial Public Class Form2
         Catch ex As Exception
             ' A failure is only logged. Returning 0 disables Wykonaj.
             LOG_Zapisz_do_LOGu("Błąd! (odswiez()) => " & ex.Message, "", "Ścieżka do plików LOG")
+            TS_ProgressBar.Visible = False
             pom = 0
             Return pom
         End Try

@@ -272,6 +272,7 @@ Partial Public Class Form2
 
 
                 ' Runs even when storing or linking failed, because that error was caught above.
+                If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
                 PictureBox1.Image = pom_obrazek
 
                 JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("     Koniec uzupełniania towarów dana binarną " & pom_path & _info_ikona & "_" & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ, False, "", False)

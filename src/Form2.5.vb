@@ -299,6 +299,7 @@ Partial Public Class Form2
                 End Try
 
                 ' The last thumbnail made stays on screen as a preview.
+                If Form1.PictureBox1.Image IsNot Nothing Then Form1.PictureBox1.Image.Dispose()
                 Form1.PictureBox1.Image = pom_img
                 Form_Status_Dodaj_Opis("     Koniec uzupełniania towarów dana binarną " & pom_path & info_ikona & _
                                        Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ)
