@@ -36,10 +36,14 @@ Public Class Okno_Drugie_Testy
     Public Sub Nowy_atrybut_towarom_i_logo_producenta()
         Na_Watku_Okien(Sub()
                            Dim okno = Okno_Glowne()
+                           ' A name without a dot fails on its own and does not end the run.
+                           Dana("bezkropki", Obraz(300, 250))
                            Dim id = Dana("foto.png", Obraz(300, 250))
                            Dim twr = Towar("T1", id)
                            Sql("INSERT INTO cdn.Producenci (Prd_Kod, Prd_Nazwa, Prd_Logo) VALUES ('P1', 'Producent', @p0)", id)
-                           Sql("INSERT INTO cdn.eSklepStanowiska (ESS_Kod, ESS_Nazwa, ESS_DaneFirmyLogo) VALUES ('S1', 'Sklep', @p0)", id)
+                           For Each sklep In {"Sklep", "Sklep B"}
+                               Sql("INSERT INTO cdn.eSklepStanowiska (ESS_Kod, ESS_Nazwa, ESS_DaneFirmyLogo) VALUES ('S1', @p0, @p1)", sklep, id)
+                           Next
                            Dim okno2 = Otworz(okno, "RadioButton_Kompresuj_Nowy_Atrybut")
                            ' "[FOTO] Zdjęcie", "[ZDJECIE_IKONA] Ikona": the goods item has no attribute of the second.
                            Kontrolka_Okna(Of ComboBox)(okno2, "ComboBox_Atr_Atrybut").SelectedIndex = 1
@@ -48,6 +52,7 @@ Public Class Okno_Drugie_Testy
                            Assert.Equal(nowy, Sql("SELECT TwA_DABID FROM cdn.TwrAtrybuty WHERE TwA_TwrId = @p0 AND TwA_DeAId = 1", twr))
                            Assert.Equal(nowy, Sql("SELECT Prd_Logo FROM cdn.Producenci"))
                            Assert.Contains("Uzupełniam eSklepStanowisko (nazwa: Sklep)", Status())
+                           Assert.Contains("Uzupełniam eSklepStanowisko (nazwa: Sklep B)", Status())
                            okno2.Close()
                        End Sub)
     End Sub
@@ -56,12 +61,14 @@ Public Class Okno_Drugie_Testy
     Public Sub Nowy_zalacznik_jako_link_albo_atrybut()
         Na_Watku_Okien(Sub()
                            Dim okno = Okno_Glowne()
-                           Dim twr = Towar("T1", Dana("foto.png", Obraz(300, 250)))
+                           Dim id = Dana("foto.png", Obraz(300, 250))
+                           Dim twr = Towar("T1", id)
+                           Wlasciciele_Logo(id)
                            okno.RadioButton_Linki.Checked = True
                            Dim okno2 = Otworz(okno, "RadioButton_Kompresuj_Nowy_Link")
                            Kliknij_I_Odpowiedz(okno2.Button_Wykonaj, 1)
                            Dim nowy = Sql("SELECT DAB_DABId FROM cdn.DaneBinarne WHERE DAB_NazwaPliku = 'ZDJECIE_IKONA_foto.PNG'")
-                           Assert.Equal(twr, Sql("SELECT DBL_ObiId FROM cdn.DaneBinarneLinki WHERE DBL_ObiTyp = 'Towary' AND DBL_DABID = @p0", nowy))
+                           Assert.Equal("Towary " & twr & ",eSklepStanowiska 1,eSklepStanowiska 2,Producenci 1,Producenci 2,Marki 1,Marki 2", Linki_Do(nowy))
 
                            Dim twr2 = Towar("T2", Dana("inne.png", Obraz(300, 250)))
                            okno.RadioButton_Atrybuty.Checked = True

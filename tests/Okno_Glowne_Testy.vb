@@ -55,6 +55,43 @@ Public Class Okno_Glowne_Testy
     End Sub
 
     <Fact>
+    Public Sub Zamien_nie_kasuje_po_bledzie_podmiany_i_drugi_raz_pomija()
+        Na_Watku_Okien(Sub()
+                           Dim okno = Okno_Glowne()
+                           Dim id = Dana("foto.jpg", Obraz(300, 250))
+                           okno.Button2.PerformClick()
+                           okno.CheckBox_Podmieniaj.Checked = True
+                           okno.CheckBox_Kasuj.Checked = True
+                           ' Without the brands' table the replacement fails part way.
+                           Sql("ALTER TABLE cdn.Marki RENAME TO Marki_x")
+                           Try
+                               Kliknij_I_Odpowiedz(okno.Button_Wykonaj, 1)
+                           Finally
+                               Sql("ALTER TABLE cdn.Marki_x RENAME TO Marki")
+                           End Try
+                           Assert.Contains("Błąd podmiany danej binarnej!", Status())
+                           Assert.Equal(1L, Sql("SELECT count(*) FROM cdn.DaneBinarne WHERE DAB_DABId = @p0", id))
+                           ' Without Zastępuj a second run leaves the converted row alone.
+                           Assert.Equal("1", okno.Label2.Text)
+                           Kliknij_I_Odpowiedz(okno.Button_Wykonaj, 1)
+                           Assert.Equal(1L, Sql("SELECT count(*) FROM cdn.DaneBinarne WHERE DAB_NazwaPliku = '_foto.PNG'"))
+                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Dodaj_jako_link_kazdemu_wlascicielowi_logo()
+        Na_Watku_Okien(Sub()
+                           Dim okno = Okno_Glowne()
+                           Wlasciciele_Logo(Dana("foto.png", Obraz(300, 250)))
+                           okno.RadioButton_Dodaj.Checked = True
+                           okno.RadioButton_Linki.Checked = True
+                           Kliknij_I_Odpowiedz(okno.Button_Wykonaj, 1)
+                           Dim nowy = Sql("SELECT DAB_DABId FROM cdn.DaneBinarne WHERE DAB_NazwaPliku = 'ZDJECIE_IKONA_foto.PNG'")
+                           Assert.Equal("eSklepStanowiska 1,eSklepStanowiska 2,Producenci 1,Producenci 2,Marki 1,Marki 2", Linki_Do(nowy))
+                       End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Opcje_zapisany_parametr_czyta_nastepne_liczenie()
         Na_Watku_Okien(Sub()
                            Dim okno = Okno_Glowne()
@@ -101,6 +138,8 @@ Public Class Okno_Glowne_Testy
                            Dim bajty(250000) As Byte
                            Call New Random(1).NextBytes(bajty)
                            Dana("zly.jpg", bajty)
+                           ' A name without a dot fails on its own and does not end the run.
+                           Dana("bezkropki", bajty)
                            Dana("dobry.jpg", Obraz(300, 250))
                            okno.Button2.PerformClick()
                            Kliknij_I_Odpowiedz(okno.Button_Wykonaj, 1)

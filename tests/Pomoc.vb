@@ -97,6 +97,20 @@ Public Module Pomoc
         Return id
     End Function
 
+    ''' <summary>Two shop stations, two producers and two brands whose logo is the binary.</summary>
+    Public Sub Wlasciciele_Logo(dabid As Integer)
+        For Each nr In {"1", "2"}
+            Sql("INSERT INTO cdn.eSklepStanowiska (ESS_Kod, ESS_Nazwa, ESS_DaneFirmyLogo) VALUES (@p0, @p0, @p1)", "Sklep" & nr, dabid)
+            Sql("INSERT INTO cdn.Producenci (Prd_Kod, Prd_Nazwa, Prd_Logo) VALUES (@p0, @p0, @p1)", "Producent" & nr, dabid)
+            Sql("INSERT INTO cdn.Marki (Mrk_Kod, Mrk_Nazwa, Mrk_Logo) VALUES (@p0, @p0, @p1)", "Marka" & nr, dabid)
+        Next
+    End Sub
+
+    ''' <summary>The owners of the links to the binary, as "table id", in the order they were made.</summary>
+    Public Function Linki_Do(dabid As Object) As String
+        Return Sql("SELECT string_agg(DBL_ObiTyp::text || ' ' || DBL_ObiId, ',' ORDER BY DBL_DBLId) FROM cdn.DaneBinarneLinki WHERE DBL_DABID = @p0", dabid)
+    End Function
+
     ''' <summary>Clicks the button and answers the message window that it opens with button nr.</summary>
     Public Sub Kliknij_I_Odpowiedz(przycisk As Button, nr As Integer)
         Dim zegar As New System.Windows.Forms.Timer With {.Interval = 50}
