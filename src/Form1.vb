@@ -14,7 +14,7 @@ Public Class Form1
     ''' <summary>
     ''' Kasuj is usable only together with Podmieniaj, and unchecking Podmieniaj also clears it.
     ''' </summary>
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Podmieniaj.CheckedChanged
+    Private Sub CheckBox_Podmieniaj_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox_Podmieniaj.CheckedChanged
         If CheckBox_Podmieniaj.Checked Then
             CheckBox_Kasuj.Enabled = True
         Else
@@ -41,7 +41,6 @@ Public Class Form1
         CheckBox_Podmieniaj.Enabled = False
         CheckBox_Podmieniaj.Checked = False
         RadioButton_Zamien.Checked = True
-        CheckBox_Podmieniaj.Enabled = False
         info_ikona = JK_Nothing(JK_LastChar(Rejestr_Odczytaj("Kod nowego atrybutu (Ikony)", False).ToString.Trim, "_"), "_")
         ' Cleared only after the radio buttons are set above, so those changes do not start a
         ' count before the first one at the next line.
@@ -135,8 +134,7 @@ Public Class Form1
             JK_Progres_Ukryj(prog)
         Catch ex As Exception
             JK_Progres_Ukryj(prog)
-            Dim pom_string = "Błąd! (odswiez()) => " & ex.Message
-            LOG_Zapisz_do_LOGu(pom_string, "", "Ścieżka do plików LOG")
+            LOG_Zapisz_do_LOGu("Błąd! (odswiez()) => " & ex.Message, "", "Ścieżka do plików LOG")
         End Try
         Return Liczba_Tow
 
@@ -144,13 +142,13 @@ Public Class Form1
 
     Private Sub Button_Wykonaj_Click(sender As Object, e As EventArgs) Handles Button_Wykonaj.Click
 
-        If JK_Komunikat(1, 16, "Uwaga", "Czy wykonano kopię bazy danych?||Operacja konwersji jest nieodwracalna!||Przerwanie operacji konwersji może uszkodzić dane!", "Tak, posiadam kopię bazy danych.", Nothing, "Nie, przerwij wykonanie.", Nothing, True, -1, DialogResult.OK, -1, "", Nothing, Nothing) = 1 Then
+        If JK_Komunikat(JK_Funkcje_Graficzne._Tlo.Standard, JK_Funkcje_Graficzne._Ikona.Uwaga, "Uwaga", "Czy wykonano kopię bazy danych?||Operacja konwersji jest nieodwracalna!||Przerwanie operacji konwersji może uszkodzić dane!", "Tak, posiadam kopię bazy danych.", Nothing, "Nie, przerwij wykonanie.", Nothing, True, -1, DialogResult.OK, -1, "", Nothing, Nothing) = 1 Then
             My.Application.DoEvents()
             Me.Refresh()
             ' Processes pom_tab from the last count, so any change of mode must recount first.
             Generuj_Dokumenty(pom_tab)
         Else
-            JK_Komunikat(1, 20, "Uwaga", "Nie wykonano kopii bazy danych!||Przerywam pracę!", "", 1, "", Nothing, True, -1, DialogResult.OK, -1, "", Nothing, Nothing)
+            JK_Komunikat(JK_Funkcje_Graficzne._Tlo.Standard, JK_Funkcje_Graficzne._Ikona.Blad, "Uwaga", "Nie wykonano kopii bazy danych!||Przerywam pracę!", "", JK_Funkcje_Graficzne._Button_Ikona.OK, "", Nothing, True, -1, DialogResult.OK, -1, "", Nothing, Nothing)
             My.Application.DoEvents()
             Me.Refresh()
 
