@@ -64,7 +64,7 @@ Partial Public Class Form2
                         Try
 
 
-                            Dim Towar As Towar = CObj(Towary.Item("TwR_TwRID = " & tab_row("TwA_TwrId")))
+                            Dim Towar As Towar = Towary.Item("TwR_TwRID = " & tab_row("TwA_TwrId"))
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Uzupełniam towar (akronim: " & Towar.Akronim & ")", False, "", False)
 
@@ -137,14 +137,14 @@ Partial Public Class Form2
                     For Each tab_row As DataRow In tabela_esklep.Rows
                         Try
 
-                            Dim esklepstanowisko As eSklepStanowisko = CObj(eSklepStanowiska.Item("ESS_ESSId = " & tab_row("ESS_ESSId")))
+                            Dim esklepstanowisko As eSklepStanowisko = eSklepStanowiska.Item("ESS_ESSId = " & tab_row("ESS_ESSId"))
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Uzupełniam eSklepStanowisko (nazwa: " & esklepstanowisko.Nazwa & ")", False, "", False)
 
                             Try ' ATRYBUT1  
                                 If _ATR1.Format = 5 Then
 
-                                    Atrybut1 = CObj(esklepstanowisko).Atrybuty.AddNew
+                                    Atrybut1 = esklepstanowisko.Atrybuty.AddNew
                                     Atrybut1.DefAtrybut = _ATR1
                                     Atrybut1.DABID = Danabinarna1.ID
 
@@ -154,7 +154,7 @@ Partial Public Class Form2
                                 JK_Bibliotekax_4.Form_Status_Dodaj_Opis("#C          Błąd dodawania atrybutu ! " & vbNewLine & vbNewLine & ex.Message, False, "", False, False)
                             End Try
 
-                            JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Zapis eSklepStanowisko (akronim: " & CObj(esklepstanowisko).Kod & ")", False, "", False)
+                            JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Zapis eSklepStanowisko (akronim: " & esklepstanowisko.Kod & ")", False, "", False)
 
                             ' Same session cycle as for products, with eSklepStanowiska created
                             ' again instead of Towary.
@@ -186,7 +186,7 @@ Partial Public Class Form2
                     For Each tab_row As DataRow In tabela_Producent.Rows
                         Try
 
-                            Dim Producent As Producent = CObj(Producenci.Item("Prd_Logo = " & tab_row("Prd_Logo")))
+                            Dim Producent As Producent = Producenci.Item("Prd_Logo = " & tab_row("Prd_Logo"))
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Uzupełniam Producenta (nazwa: " & Producent.Nazwa & ")", False, "", False)
 
@@ -230,7 +230,7 @@ Partial Public Class Form2
                     For Each tab_row As DataRow In tabela_Marka.Rows
                         Try
 
-                            Dim Marka As Marka = CObj(Marki.Item("Mrk_Logo = " & tab_row("Mrk_Logo")))
+                            Dim Marka As Marka = Marki.Item("Mrk_Logo = " & tab_row("Mrk_Logo"))
 
                             JK_Bibliotekax_4.Form_Status_Dodaj_Opis_Debug("          Uzupełniam Markę (nazwa: " & Marka.Nazwa & ")", False, "", False)
 

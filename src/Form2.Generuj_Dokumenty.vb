@@ -246,7 +246,7 @@ Partial Public Class Form2
 
     Private Sub JK_NumericUpDown1_LostFocus(sender As Object, e As System.EventArgs) Handles JK_NumericUpDown1.LostFocus
         ' Only copy mode passes True to odswiez.
-        odswiez(IIf(RadioButton_Kopiuj_DaneBinarne.Checked, True, False))
+        odswiez(RadioButton_Kopiuj_DaneBinarne.Checked)
     End Sub
 
     Private Sub Button_Folder_Zapisu_Plikow_TylkoKopiuj_Click(sender As System.Object, e As System.EventArgs) Handles Button_Folder_Zapisu_Plikow_TylkoKopiuj.Click

@@ -72,7 +72,7 @@ Partial Public Class Form2
 
         ' Wykonaj stays enabled only when the refresh found at least one row. Copy mode lists rows
         ' of any size.
-        Button_Wykonaj.Enabled = Not (odswiez(IIf(RadioButton_Kopiuj_DaneBinarne.Checked, True, False)) = 0)
+        Button_Wykonaj.Enabled = Not (odswiez(RadioButton_Kopiuj_DaneBinarne.Checked) = 0)
 
     End Sub
 
@@ -93,7 +93,7 @@ Partial Public Class Form2
         End If
 
         ' Counts again after the run, so the button reflects what is still left to process.
-        Button_Wykonaj.Enabled = Not (odswiez(IIf(RadioButton_Kopiuj_DaneBinarne.Checked, True, False)) = 0)
+        Button_Wykonaj.Enabled = Not (odswiez(RadioButton_Kopiuj_DaneBinarne.Checked) = 0)
 
     End Sub
 
