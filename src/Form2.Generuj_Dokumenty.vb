@@ -35,8 +35,6 @@ Partial Public Class Form2
 
                 GenerujDokumenty.rDaneBinarne = JK_OPT_Sesja.CreateObject("CDN.DaneBinarne")
 
-                GenerujDokumenty.rDanabinarna = New CDNTwrb1.DanaBinarnaClass
-
                 If RadioButton_Kompresuj_Nowy_Atrybut.Checked = True OrElse RadioButton_Kompresuj_Nowy_Link.Checked = True Then
                     Dim pom_Kod_Atrybutu As String
                     ' The NOWY załącznik mode takes its code from its own combo box.

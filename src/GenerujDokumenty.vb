@@ -67,8 +67,6 @@ Module GenerujDokumenty
 
                 rDaneBinarne = JK_OPT_Sesja.CreateObject("CDN.DaneBinarne")
 
-                rDanabinarna = New CDNTwrb1.DanaBinarna
-
                 'pobranie parametry z rejestra
                 pom_path = JK_LastChar(Rejestr_Odczytaj("Folder obrazów", False).ToString.Trim, "\")
                 _typ = Rejestr_Odczytaj("Typ pliku <jpg/png>", False).ToString.Trim.ToUpper

@@ -17,8 +17,6 @@ Module ZmienFoto_Module
         Dim pom_podmieniono As Boolean = False
         Dim pom_datatable As DataTable
 
-
-        Dim word As Object
         ' A row is processed when it has a file name or its size does not exceed pom_rozm, and its
         ' extension is not .PDF. Other rows are only logged as skipped, together with their size.
         If (Not (pom_row("DAB_NazwaPliku") & "").ToString.Trim = "" OrElse Not pom_row("DAB_RozmiarWartosci") > pom_rozm) And Not Mid(pom_row("DAB_NazwaPliku"), Math.Max(InStrRev(pom_row("DAB_NazwaPliku"), "."), 1)).ToUpper = ".PDF" Then
@@ -40,8 +38,6 @@ Module ZmienFoto_Module
                     My.Application.DoEvents()
                     Form1.ProgressBar2.Refresh()
 
-                    rDanabinarna = New CDNTwrb1.DanaBinarnaClass()
-
                     rDanabinarna = rDaneBinarne("DAB_DABID=" & pom_row("DAB_DABID"))
 
                     ' This must run before the file is read from pom_path below.
@@ -55,7 +51,7 @@ Module ZmienFoto_Module
 
                         Dim image1 As System.Drawing.Image
                         ' Only _typ "PNG" selects the PNG format; any other value produces JPG.
-                        image1 = JK_Image_Resize(pom_rozm, pom_procent, pom_path & pom_row("DAB_NazwaPliku"), CInt(pom_row("DAB_RozmiarWartosci")), IIf(_typ = "PNG", JK_Funkcje_Graficzne.JK_Image_Resize_Typ_Pliku_Enum.PNG, JK_Funkcje_Graficzne.JK_Image_Resize_Typ_Pliku_Enum.JPG))
+                        image1 = JK_Image_Resize(pom_rozm, pom_procent, pom_path & pom_row("DAB_NazwaPliku"), pom_row("DAB_RozmiarWartosci"), IIf(_typ = "PNG", JK_Funkcje_Graficzne.JK_Image_Resize_Typ_Pliku_Enum.PNG, JK_Funkcje_Graficzne.JK_Image_Resize_Typ_Pliku_Enum.JPG))
 
                         Try
                             ' The "_" prefix keeps the exported original apart from the result.
@@ -66,13 +62,9 @@ Module ZmienFoto_Module
                             image1 = Nothing
 
 
-                            DaneBinarne = New CDNTwrb1.DaneBinarne()
-
-
                             DaneBinarne = JK_OPT_Sesja.CreateObject("CDN.DaneBinarne")
 
-                            Dim rDanaBinarna2 As DanaBinarna = New CDNTwrb1.DanaBinarnaClass
-                            rDanaBinarna2 = DaneBinarne.AddNew
+                            Dim rDanaBinarna2 As DanaBinarna = DaneBinarne.AddNew
                             rDanaBinarna2.Nazwa = "_" & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ
                             rDanaBinarna2.NazwaPliku = "_" & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ
                             rDanaBinarna2.DodajPlik(pom_path & "_" & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ)
@@ -156,7 +148,6 @@ Module ZmienFoto_Module
 
                             ' A fresh session is opened after each file, so the next row's objects
                             ' come from a new session.
-                            JK_OPT_Sesja = New CDNBase.AdoSessionClass()
                             JK_OPT_Sesja = JK_OPT_Login.CreateSession
 
                         Catch ex As Exception
@@ -167,12 +158,10 @@ Module ZmienFoto_Module
 
                     Catch ex As Exception
                         ' A failure while loading or resizing the image is logged and flagged.
-                        word = pom_path & Mid(pom_row("DAB_NazwaPliku"), 1, InStrRev(pom_row("DAB_NazwaPliku"), ".") - 1) & "." & _typ
                         GenerujDokumenty_BLAD = True
                         Module_Form_Status.Form_Status_Dodaj_Opis("#CBłąd konwersji pliku " & pom_path & pom_row("DAB_NazwaPliku") & "!" & vbCrLf & vbCrLf & ex.Message, False, "", False, False)
                     End Try
                     Form1.ProgressBar2.Visible = False
-                Else
                 End If
 
                 Form1.PictureBox1.Refresh()

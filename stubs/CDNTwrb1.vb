@@ -56,10 +56,6 @@ Namespace CDNTwrb1
         End Sub
     End Class
 
-    Public Class DanaBinarnaClass
-        Inherits DanaBinarna
-    End Class
-
     <ProgId("CDN.DefAtrybuty")>
     Public Class DefAtrybuty
         Inherits Kolekcja(Of DefAtrybut)

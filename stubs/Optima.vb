@@ -178,8 +178,4 @@ Namespace CDNBase
             Usuniete.Clear()
         End Sub
     End Class
-
-    Public Class AdoSessionClass
-        Inherits AdoSession
-    End Class
 End Namespace
