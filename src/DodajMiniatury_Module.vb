@@ -360,7 +360,7 @@ Module DodajMiniatury_Module
             ' The flag tells the caller that at least one file failed. The inner exception message
             ' is shown when there is one, since it is usually the more specific one.
             GenerujDokumenty_BLAD = True
-            If Not IsNothing(ex.InnerException) = True Then
+            If Not IsNothing(ex.InnerException) Then
                 Form_Status_Dodaj_Opis("#CBłąd konwersji pliku!" + vbNewLine + vbNewLine + ex.InnerException.Message, False, "", False, False)
             Else
                 Form_Status_Dodaj_Opis("#CBłąd konwersji pliku!" + vbNewLine + vbNewLine + ex.Message, False, "", False, False)

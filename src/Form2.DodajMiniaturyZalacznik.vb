@@ -68,11 +68,11 @@ Partial Public Class Form2
                     Towary = JK_OPT_Sesja.CreateObject("CDN.Towary")
                     ' The lookup uses the original record's ID, not the new one, so only objects
                     ' that used the source picture are found.
-                    Dim _dt_tw As DataTable = Tabela_Select("TwA_DABID,TwA_TwrId", "CDN.TwrAtrybuty", "TwA_DABID = " & rDanabinarna.ID)
-                    For Each _rowX1 As DataRow In _dt_tw.Rows
+                    Dim _dt_Towary As DataTable = Tabela_Select("TwA_DABID,TwA_TwrId", "CDN.TwrAtrybuty", "TwA_DABID = " & rDanabinarna.ID)
+                    For Each _row As DataRow In _dt_Towary.Rows
                         Try
                             Dim Towar As CDNTwrb1.Towar
-                            Towar = Towary("TwR_TwRID = " & _rowX1("TwA_TwrId"))
+                            Towar = Towary("TwR_TwRID = " & _row("TwA_TwrId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam towar (akronim: " & Towar.Akronim & ")")
 
                             ' One choice covers the whole run: with links selected the thumbnail
@@ -135,11 +135,11 @@ Partial Public Class Form2
 
                     'eSklepStanowiska
                     eSklepStanowiska = JK_OPT_Sesja.CreateObject("CDN.eSklepStanowiska")
-                    Dim _dt_tw2 As DataTable = Tabela_Select("ESS_ESSId,ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID)
-                    For Each _rowX1 As DataRow In _dt_tw2.Rows
+                    Dim _dt_eSklepStanowiska As DataTable = Tabela_Select("ESS_ESSId,ESS_DaneFirmyLogo,ESS_Nazwa", "CDN.eSklepStanowiska", "ESS_DaneFirmyLogo = " & rDanabinarna.ID)
+                    For Each _row As DataRow In _dt_eSklepStanowiska.Rows
                         Try
                             Dim eSklepStanowisko As OP_Twrb2Lib.eSklepStanowisko
-                            eSklepStanowisko = eSklepStanowiska("ESS_ESSId = " & _rowX1("ESS_ESSId"))
+                            eSklepStanowisko = eSklepStanowiska("ESS_ESSId = " & _row("ESS_ESSId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam eSklepStanowisko (nazwa: " & eSklepStanowisko.Nazwa & ")")
 
                             If Form1.RadioButton_Linki.Checked Then
@@ -188,11 +188,11 @@ Partial Public Class Form2
 
                     'Producenci
                     Producenci = JK_OPT_Sesja.CreateObject("CDN.Producenci")
-                    Dim _dt_tw3 As DataTable = Tabela_Select("Prd_PrdId,Prd_Logo,Prd_Nazwa", "CDN.Producenci", "Prd_Logo = " & rDanabinarna.ID)
-                    For Each _rowX1 As DataRow In _dt_tw3.Rows
+                    Dim _dt_Producenci As DataTable = Tabela_Select("Prd_PrdId,Prd_Logo,Prd_Nazwa", "CDN.Producenci", "Prd_Logo = " & rDanabinarna.ID)
+                    For Each _row As DataRow In _dt_Producenci.Rows
                         Try
                             Dim Producent As OP_Twrb2Lib.Producent
-                            Producent = Producenci("Prd_PrdId = " & _rowX1("Prd_PrdId"))
+                            Producent = Producenci("Prd_PrdId = " & _row("Prd_PrdId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam Producenta (nazwa: " & Producent.Nazwa & ")")
 
                             If Form1.RadioButton_Linki.Checked Then
@@ -241,11 +241,11 @@ Partial Public Class Form2
 
                     'Marki
                     Marki = JK_OPT_Sesja.CreateObject("CDN.Marki")
-                    Dim _dt_tw4 As DataTable = Tabela_Select("Mrk_MrkId,Mrk_Logo,Mrk_Nazwa", "CDN.Marki", "Mrk_Logo = " & rDanabinarna.ID)
-                    For Each _rowX1 As DataRow In _dt_tw4.Rows
+                    Dim _dt_Marki As DataTable = Tabela_Select("Mrk_MrkId,Mrk_Logo,Mrk_Nazwa", "CDN.Marki", "Mrk_Logo = " & rDanabinarna.ID)
+                    For Each _row As DataRow In _dt_Marki.Rows
                         Try
                             Dim Marka As OP_Twrb2Lib.Marka
-                            Marka = Marki("Mrk_MrkId = " & _rowX1("Mrk_MrkId"))
+                            Marka = Marki("Mrk_MrkId = " & _row("Mrk_MrkId"))
                             Form_Status_Dodaj_Opis("          Uzupełniam Markę (nazwa: " & Marka.Nazwa & ")")
 
                             If Form1.RadioButton_Linki.Checked Then
